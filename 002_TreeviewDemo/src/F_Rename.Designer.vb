@@ -87,7 +87,7 @@ Partial Class F_Rename
         '
         Me.txtNewFolderName._DecimalPoint = True
         Me.txtNewFolderName._HighlightText = True
-        Me.txtNewFolderName._KeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.Keys_All
+        Me.txtNewFolderName._KeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtNewFolderName._MinusSign = True
         Me.txtNewFolderName._ThousandsSeparator = True
         Me.txtNewFolderName._TrimSpaces = False
@@ -130,7 +130,7 @@ Partial Class F_Rename
         '
         Me.txtNewFileName._DecimalPoint = True
         Me.txtNewFileName._HighlightText = True
-        Me.txtNewFileName._KeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.Keys_All
+        Me.txtNewFileName._KeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtNewFileName._MinusSign = True
         Me.txtNewFileName._ThousandsSeparator = True
         Me.txtNewFileName._TrimSpaces = False
