@@ -64,7 +64,7 @@ Public Class C_FileExists
         Dim sb As New C_StringBuilder
         With sb
             ' Rebuilt only after the rename returns, so a failed rename leaves FilePath unchanged.
-            .AppendText(AddChar(FolderFromPath(_strFilePath, "\"), "\"))
+            .AppendText(AddChar(FolderFromPath(_strFilePath, Path.DirectorySeparatorChar), Path.DirectorySeparatorChar))
             .AppendText(NewFileName)
             _strFilePath = .FullText
         End With

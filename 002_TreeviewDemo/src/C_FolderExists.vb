@@ -92,7 +92,7 @@ Public Class C_FolderExists
         With sb
             ' Rebuilt only after the rename returns, so a failed rename leaves FolderPath
             ' unchanged.
-            .AppendText(AddChar(FolderFromPath(_strFolderPath, "\"), "\"))
+            .AppendText(AddChar(FolderFromPath(_strFolderPath, Path.DirectorySeparatorChar), Path.DirectorySeparatorChar))
             .AppendText(NewFolderName)
             _strFolderPath = .FullText
         End With

@@ -58,7 +58,7 @@ Public Class F_Treeview_Demo
 			If lt_new_name.Length <= 0 Then Exit Sub
 			' - - -
 			.ClearText()
-			.AppendText(AddChar(lblLocalPath.Text, "\"))
+			.AppendText(AddChar(lblLocalPath.Text, Path.DirectorySeparatorChar))
 			.AppendText(lt_new_name)
 			lt_new_name = .FullText
 			' - - - - - - 
@@ -370,7 +370,7 @@ Public Class F_Treeview_Demo
 		' - - -
 		TurnOnHourglass()
 		lblLocalPath.Text = CStr(e.Node.Tag)
-		Dim lt_path As String = AddChar(CStr(e.Node.Tag), "\")
+		Dim lt_path As String = AddChar(CStr(e.Node.Tag), Path.DirectorySeparatorChar)
 		tvwLocalFolders.BeginUpdate()
 		' - - -
 		ltNode = e.Node.FirstNode
