@@ -76,11 +76,10 @@ Public Class TreeviewDemoTests
         Reach(folder)
 
         Assert.Equal(folder, Find(Of Label)(main, "lblLocalPath").Text)
-        Dim rows = Find(Of ListView)(main, "lvwLocalFiles").Items.Cast(Of ListViewItem).ToDictionary(Function(i) i.Text, Function(i) i.SubItems(2).Text)
+        Dim rows = Find(Of ListView)(main, "lvwLocalFiles").Items.Cast(Of ListViewItem).ToDictionary(Function(i) i.Text)
         Assert.Equal({"big.bin", "mid.bin", "small.txt"}, rows.Keys.OrderBy(Function(n) n))
-        Assert.Equal({"512 B", "1.5 KB", "5.0 MB"}, {rows("small.txt"), rows("mid.bin"), rows("big.bin")})
-        Dim small = Find(Of ListView)(main, "lvwLocalFiles").Items.Cast(Of ListViewItem).First(Function(i) i.Text = "small.txt")
-        Assert.Equal(CStr(File.GetLastWriteTime(Path.Combine(folder, "small.txt"))), small.SubItems(1).Text)
+        Assert.Equal({"512 B", "1.5 KB", "5.0 MB"}, {"small.txt", "mid.bin", "big.bin"}.Select(Function(n) rows(n).SubItems(2).Text))
+        Assert.Equal(CStr(File.GetLastWriteTime(Path.Combine(folder, "small.txt"))), rows("small.txt").SubItems(1).Text)
     End Sub
 
     <Fact>
