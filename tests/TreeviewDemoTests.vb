@@ -178,7 +178,7 @@ Public Class TreeviewDemoTests
     End Sub
 
     <Fact>
-    Public Sub Refresh_ComesBackToTheSelectedFolder()
+    Public Sub Refresh_ComesBackToTheSelectedFolderOrItsDeepestRemainingParent()
         Dim folder = Path.Combine(root, "a", "b")
         Reach(folder)
         File.WriteAllText(Path.Combine(folder, "late.txt"), "")
@@ -186,6 +186,10 @@ Public Class TreeviewDemoTests
         Assert.Equal(folder, CStr(Tree.SelectedNode.Tag))
         Assert.Equal(folder, Find(Of Label)(main, "lblLocalPath").Text)
         Assert.Equal({"late.txt"}, Files())
+
+        Directory.Delete(folder, True)
+        Click(main, "Refresh")
+        Assert.Equal(Path.Combine(root, "a"), Find(Of Label)(main, "lblLocalPath").Text)
     End Sub
 
 End Class

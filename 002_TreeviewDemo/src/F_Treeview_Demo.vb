@@ -302,7 +302,7 @@ Public Class F_Treeview_Demo
 		Do While lt_i > -1
 			ltNode = tvwLocalFolders.SelectedNode.FirstNode
 			lt_found = False
-			Do
+			Do Until ltNode Is Nothing
 				If ltNode.Tag = lt_arr(lt_i) Then
 					tvwLocalFolders.SelectedNode = ltNode
 					' Subfolders are listed here because BeforeExpand is skipped while
@@ -314,7 +314,7 @@ Public Class F_Treeview_Demo
 				End If
 				' - - -
 				ltNode = ltNode.NextNode
-			Loop Until ltNode Is Nothing
+			Loop
 			If lt_found Then
 				ltNode = Nothing
 			Else
