@@ -59,8 +59,11 @@ Public Class ExtendedTextboxTests
     <InlineData(KeystrokeOption.LettersOnly, "aZ ", "09-()!.")>
     <InlineData(KeystrokeOption.NoSpecialChar, "aZ 09", "-()!.")>
     <InlineData(KeystrokeOption.PhoneChar, "09-() ", "aZ!.")>
-    Public Sub EachOptionAcceptsItsCharactersAndAlwaysBackspaceAndEnter(keystrokes As KeystrokeOption, accepted As String, refused As String)
+    Public Sub EachOptionAcceptsItsCharactersAndAlwaysBackspaceEnterCopyPasteAndCutAndRaisesTheKeyEvents(keystrokes As KeystrokeOption, accepted As String, refused As String)
         Dim box = NewBox(keystrokes)
+        Dim keyDowns = 0, keyPresses = 0
+        AddHandler box.KeyDown, Sub() keyDowns += 1
+        AddHandler box.KeyPress, Sub() keyPresses += 1
         For Each ch In accepted
             Assert.True(box.Press(Keys.None, ch), "accepts " & ch)
         Next
@@ -69,6 +72,10 @@ Public Class ExtendedTextboxTests
         Next
         Assert.True(box.Press(Keys.Back, ChrW(8)))
         Assert.True(box.Press(Keys.Enter, ChrW(13)))
+        Assert.True(box.Press(Keys.Control Or Keys.C, ChrW(3)))
+        Assert.True(box.Press(Keys.Control Or Keys.V, ChrW(22)))
+        Assert.True(box.Press(Keys.Control Or Keys.X, ChrW(24)))
+        Assert.Equal({accepted.Length + refused.Length + 5, accepted.Length + refused.Length + 5}, {keyDowns, keyPresses})
     End Sub
 
     <Fact>
@@ -112,11 +119,14 @@ Public Class ExtendedTextboxTests
         Dim trim = NewBox(KeystrokeOption.All)
         Dim keep = NewBox(KeystrokeOption.All)
         trim._TrimSpaces = True
+        Dim leftWith As String = Nothing
+        AddHandler trim.Leave, Sub() leftWith = trim.Text
         trim.Text = "  a b  "
         keep.Text = "  c  "
         trim.Focus()
         keep.Focus()
         Assert.Equal("a b", trim.Text)
+        Assert.Equal("a b", leftWith)
         trim.Focus()
         Assert.Equal("  c  ", keep.Text)
     End Sub

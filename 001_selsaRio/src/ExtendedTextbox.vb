@@ -1,6 +1,6 @@
 ''' <summary>
 ''' TextBox that filters typed characters per _KeyStrokes and can select all on focus or trim on
-''' leave; Backspace and Enter are never filtered.
+''' leave; Backspace, Enter and the Ctrl+C, Ctrl+V and Ctrl+X characters are never filtered.
 ''' </summary>
 Public Class ExtendedTextbox
   Inherits TextBox
@@ -29,6 +29,9 @@ Public Class ExtendedTextbox
   Private Const mtSPACE As String = " "
   Private Const miKEY_BACKSPACE As Integer = 8
   Private Const miKEY_ENTER As Integer = 13
+  Private Const miKEY_CTRL_C As Integer = 3
+  Private Const miKEY_CTRL_V As Integer = 22
+  Private Const miKEY_CTRL_X As Integer = 24
   ''' <summary>
   ''' Set just before SendKeys injects a replacement character, so the next KeyPress passes
   ''' unchecked; cleared after that one keystroke.
@@ -132,6 +135,7 @@ Public Class ExtendedTextbox
   End Property
 
   Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+    MyBase.OnGotFocus(e)
     ' False leaves nothing selected, with the caret after the last character.
     Select Case _mbHighlightText
       Case True
@@ -154,13 +158,14 @@ Public Class ExtendedTextbox
       Case Else
         meLastKeystroke = KeyPressed.NothingSpecial
     End Select
+    MyBase.OnKeyDown(e)
   End Sub
 
   Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
     Select Case Asc(e.KeyChar)
-      ' Backspace (8) and Enter (13) pass under every option so editing and form submission keep
-      ' working.
-      Case miKEY_BACKSPACE, miKEY_ENTER
+      ' Backspace (8), Enter (13) and Ctrl+C, Ctrl+V and Ctrl+X pass under every option so
+      ' editing, form submission, copy, paste and cut keep working.
+      Case miKEY_BACKSPACE, miKEY_ENTER, miKEY_CTRL_C, miKEY_CTRL_V, miKEY_CTRL_X
       Case Else
         Select Case _meKeystrokeOption
           ' All accepts every character.
@@ -176,6 +181,7 @@ Public Class ExtendedTextbox
             AllowPhoneChar(e)
         End Select
     End Select
+    MyBase.OnKeyPress(e)
   End Sub
 
   Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
@@ -183,6 +189,7 @@ Public Class ExtendedTextbox
       Case True
         MyBase.Text = MyBase.Text.Trim()
     End Select
+    MyBase.OnLeave(e)
   End Sub
 
   Private Sub AllowLettersOnly(ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -237,8 +244,9 @@ Public Class ExtendedTextbox
       Case CStr(mtMinus)
         Select Case _mbMinusSign
           Case True
-            ' A minus is accepted only with the caret at position 0.
-            Select Case Me.SelectionStart > 0
+            ' A minus is accepted only with the caret at position 0, and not before a minus that
+            ' is already there.
+            Select Case Me.SelectionStart > 0 Or (Me.SelectionLength = 0 And Me.Text.StartsWith(mtMinus))
               Case True
                 lbRejectKeystroke = True
             End Select
