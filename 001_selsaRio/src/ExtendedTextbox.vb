@@ -211,7 +211,6 @@ Public Class ExtendedTextbox
     Dim lbRejectKeystroke As Boolean
     Dim ltChar As String
     Dim lbLiteralChar As Boolean
-    Dim leKeyPressed As KeyPressed
 
     ' This is the character SendKeys injected for a replaced key; accepting it without checks
     ' stops it from being replaced again.

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports selsario
 Imports Treeview_Demo.M_Common
 
 Public Class F_Treeview_Demo
