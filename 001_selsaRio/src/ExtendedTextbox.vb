@@ -195,8 +195,8 @@ Public Class ExtendedTextbox
   Private Sub AllowLettersOnly(ByVal e As System.Windows.Forms.KeyPressEventArgs)
     With e
       Select Case _
-      CBool(CStr(.KeyChar) >= mtLOWER_A And CStr(.KeyChar) <= mtLOWER_Z) _
-      Or CBool(CStr(.KeyChar) >= mtUPPER_A And CStr(.KeyChar) <= mtUPPER_Z) _
+      (CStr(.KeyChar) >= mtLOWER_A And CStr(.KeyChar) <= mtLOWER_Z) _
+      Or (CStr(.KeyChar) >= mtUPPER_A And CStr(.KeyChar) <= mtUPPER_Z) _
       Or CStr(.KeyChar) = mtSPACE
 
         Case True
@@ -226,13 +226,13 @@ Public Class ExtendedTextbox
     Select Case meLastKeystroke
       Case KeyPressed.NumberPadDecimal
         'hit the numberpad key for decimal
-        ltChar = CStr(mtDecimal)
+        ltChar = mtDecimal
         lbLiteralChar = True
       Case KeyPressed.SpaceBar
         'hit the spacebar for nbspace
         Select Case Asc(mtSeparator) = 160
           Case True
-            ltChar = CStr(mtSeparator)
+            ltChar = mtSeparator
             lbLiteralChar = True
         End Select
     End Select
@@ -240,7 +240,7 @@ Public Class ExtendedTextbox
     lbRejectKeystroke = False
 
     Select Case ltChar
-      Case CStr(mtMinus)
+      Case mtMinus
         Select Case _mbMinusSign
           Case True
             ' A minus is accepted only with the caret at position 0, and not before a minus that
@@ -253,7 +253,7 @@ Public Class ExtendedTextbox
             lbRejectKeystroke = True
         End Select
 
-      Case CStr(mtDecimal)
+      Case mtDecimal
         Select Case _mbDecimalPoint
           Case True
             ' A second decimal separator is rejected whenever the text already holds one, even
@@ -277,7 +277,7 @@ Public Class ExtendedTextbox
         End Select
 
       ' Group separators are accepted at any position and any number of times.
-      Case CStr(mtSeparator)
+      Case mtSeparator
         Select Case _mbThousandsSeparator
           Case True
             Select Case lbLiteralChar
@@ -294,7 +294,7 @@ Public Class ExtendedTextbox
       Case Else
         ' Digits are tested on the typed character as one-character strings, not on the
         ' substituted ltChar.
-        Select Case CBool(CStr(e.KeyChar) >= mtZERO And CStr(e.KeyChar) <= mtNINE)
+        Select Case CStr(e.KeyChar) >= mtZERO And CStr(e.KeyChar) <= mtNINE
           Case False
             lbRejectKeystroke = True
         End Select
@@ -309,9 +309,9 @@ Public Class ExtendedTextbox
   Private Sub AllowNoSpecialChar(ByVal e As System.Windows.Forms.KeyPressEventArgs)
     With e
       Select Case _
-      CBool(CStr(.KeyChar) >= mtLOWER_A And CStr(.KeyChar) <= mtLOWER_Z) _
-      Or CBool(CStr(.KeyChar) >= mtUPPER_A And CStr(.KeyChar) <= mtUPPER_Z) _
-      Or CBool(CStr(.KeyChar) >= mtZERO And CStr(.KeyChar) <= mtNINE) _
+      (CStr(.KeyChar) >= mtLOWER_A And CStr(.KeyChar) <= mtLOWER_Z) _
+      Or (CStr(.KeyChar) >= mtUPPER_A And CStr(.KeyChar) <= mtUPPER_Z) _
+      Or (CStr(.KeyChar) >= mtZERO And CStr(.KeyChar) <= mtNINE) _
       Or CStr(.KeyChar) = mtSPACE
 
         Case True
@@ -326,7 +326,7 @@ Public Class ExtendedTextbox
   Private Sub AllowPhoneChar(ByVal e As System.Windows.Forms.KeyPressEventArgs)
     With e
       Select Case _
-      CBool(CStr(.KeyChar) >= mtZERO And CStr(.KeyChar) <= mtNINE) _
+      (CStr(.KeyChar) >= mtZERO And CStr(.KeyChar) <= mtNINE) _
       Or (CStr(.KeyChar) = mtDASH) _
       Or (CStr(.KeyChar) = mtLEFT_PAREN) _
       Or (CStr(.KeyChar) = mtRIGHT_PAREN) _
